@@ -39,7 +39,7 @@ Public Class frmRenameLikeLegalDoes
         cmbDateFormat.Items.Add("yyyyMMdd")
         cmbDateFormat.Items.Add("yyyy-MM-dd")
         cmbDateFormat.Items.Add("yyyy.MM.dd")
-        cmbDateFormat.Items.Add("MM/ss/yyyy")
+        cmbDateFormat.Items.Add("MM/dd/yyyy")
         cmbDateFormat.Text = "yyyyMMdd"
         cmbFileFormat.Items.Add("*.*")
         cmbFileFormat.Items.Add("*.txt")
@@ -75,7 +75,7 @@ Public Class frmRenameLikeLegalDoes
                 End If
                 ' The program quits after every context-menu run, whether the rename happened or
                 ' the lock message was shown, so the settings window never stays open.
-                Application.Exit()
+                Close()
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Rename Error")
