@@ -1,0 +1,86 @@
+' The tests share one registry key and one display, so none runs beside another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Harness
+
+    Public ReadOnly ExePath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "btRenameLikeLegalDoes.exe")
+    Public Const VerbKey As String = "Software\Classes\*\shell\Rename like Legal does"
+
+    ''' <summary>
+    ''' Starts the program as Explorer or a user does, with the given command line.
+    ''' </summary>
+    Public Function StartProgram(ByVal args As String) As Process
+        Return Process.Start(New ProcessStartInfo("mono", """" & ExePath & """ " & args) With {.UseShellExecute = False})
+    End Function
+
+    Public Function Xdotool(ByVal args As String) As String
+        Using tool As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output = tool.StandardOutput.ReadToEndAsync()
+            If Not tool.WaitForExit(10000) Then tool.Kill()
+            Return output.Result.Trim()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Polls the condition for up to 30 seconds.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline As Date = Now.AddSeconds(30)
+        Do Until condition()
+            If Now > deadline Then Return False
+            Threading.Thread.Sleep(250)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Writes the verb's settings as Install writes them with the defaults, but the date location.
+    ''' </summary>
+    Public Sub WriteSettings(ByVal dateLocation As String)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(VerbKey)
+            key.SetValue("Language", "EN")
+            key.SetValue("DateFormat", "yyyyMMdd")
+            key.SetValue("DateLocation", dateLocation)
+        End Using
+    End Sub
+
+    Public Function Value(ByVal subKey As String, ByVal name As String) As Object
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(VerbKey & subKey)
+            Return key?.GetValue(name)
+        End Using
+    End Function
+
+End Module
+
+''' <summary>
+''' The settings window of the program started with no arguments, clicked at designer coordinates.
+''' </summary>
+Public Class SettingsWindow
+    Implements IDisposable
+
+    Public ReadOnly Program As Process = StartProgram("")
+    Private ReadOnly id As String
+    Private ReadOnly geometry As New Dictionary(Of String, Integer)
+
+    Public Sub New()
+        Assert.True(WaitFor(Function() Xdotool("search --name ""^Rename like Legal does""") <> ""))
+        id = Xdotool("search --name ""^Rename like Legal does""").Split(ControlChars.Lf)(0)
+        Threading.Thread.Sleep(1000)
+        For Each line As String In Xdotool("getwindowgeometry --shell " & id).Split(ControlChars.Lf)
+            geometry(line.Split("="c)(0)) = CInt(line.Split("="c)(1))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The window is the designer's 301x172 client scaled to the screen's font.
+    ''' </summary>
+    Public Sub Click(ByVal x As Integer, ByVal y As Integer)
+        Xdotool("mousemove --window " & id & " " & x * geometry("WIDTH") \ 301 & " " & y * geometry("HEIGHT") \ 172 & " click 1")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Program.HasExited Then Program.Kill()
+        Program.Dispose()
+    End Sub
+
+End Class
