@@ -59,12 +59,14 @@ Public Class SettingsWindow
     Implements IDisposable
 
     Public ReadOnly Program As Process = StartProgram("")
-    Private ReadOnly id As String
+    Private id As String
     Private ReadOnly geometry As New Dictionary(Of String, Integer)
 
     Public Sub New()
-        Assert.True(WaitFor(Function() Xdotool("search --name ""^Rename like Legal does""") <> ""))
-        id = Xdotool("search --name ""^Rename like Legal does""").Split(ControlChars.Lf)(0)
+        Assert.True(WaitFor(Function()
+                                id = Xdotool("search --name ""^Rename like Legal does""").Split(ControlChars.Lf)(0)
+                                Return id <> ""
+                            End Function))
         Threading.Thread.Sleep(1000)
         For Each line As String In Xdotool("getwindowgeometry --shell " & id).Split(ControlChars.Lf)
             geometry(line.Split("="c)(0)) = CInt(line.Split("="c)(1))
