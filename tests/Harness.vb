@@ -69,7 +69,8 @@ Public Class SettingsWindow
                             End Function))
         Threading.Thread.Sleep(1000)
         For Each line As String In Xdotool("getwindowgeometry --shell " & id).Split(ControlChars.Lf)
-            geometry(line.Split("="c)(0)) = CInt(line.Split("="c)(1))
+            Dim pair As String() = line.Split("="c)
+            geometry(pair(0)) = CInt(pair(1))
         Next
     End Sub
 
