@@ -39,7 +39,7 @@ Public Class frmRenameLikeLegalDoes
         cmbDateFormat.Items.Add("yyyyMMdd")
         cmbDateFormat.Items.Add("yyyy-MM-dd")
         cmbDateFormat.Items.Add("yyyy.MM.dd")
-        cmbDateFormat.Items.Add("MM/dd/yyyy")
+        cmbDateFormat.Items.Add("MM-dd-yyyy")
         cmbDateFormat.Text = "yyyyMMdd"
         cmbFileFormat.Items.Add("*.*")
         cmbFileFormat.Items.Add("*.txt")
@@ -50,7 +50,7 @@ Public Class frmRenameLikeLegalDoes
         Dim Args() As String = System.Environment.GetCommandLineArgs()
         Try
             If Args.Length > 1 Then
-                If Args(2) = "legacy" Then
+                If Args.Length > 2 AndAlso Args(2) = "legacy" Then
                     Opacity = 0.0
                     Visible = False
                     ShowInTaskbar = False
@@ -79,6 +79,7 @@ Public Class frmRenameLikeLegalDoes
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Rename Error")
+            Close()
         End Try
 
     End Sub
@@ -187,7 +188,7 @@ Public Class frmRenameLikeLegalDoes
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
 
         Dim Args() As String = System.Environment.GetCommandLineArgs()
-        If Args.Length > 1 Then
+        If Args.Length > 2 Then
             If Args(2) = "legacy" Then
                 'Hide window in the background for automatic resolver
                 MyBase.OnLoad(e)
@@ -263,10 +264,10 @@ Public Class frmRenameLikeLegalDoes
                 End If
 
                 'Determine position of the date within the filename
-                If chkDateJustificationLeft.Checked Then
-                    datePosition = "prefix"
-                ElseIf chkDateJustificationRight.Checked Then
+                If chkDateJustificationRight.Checked Then
                     datePosition = "suffix"
+                ElseIf chkDateJustificationLeft.Checked Then
+                    datePosition = "prefix"
                 End If
 
                 'Modify file format from combobox to create the AppliesTo filter
@@ -294,10 +295,10 @@ Public Class frmRenameLikeLegalDoes
 
                 'Add command line for pointing to this executable
                 Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(strKey & "\" & strKey2 & "\command")
-                    ' The path is quoted so names with spaces arrive as one argument. At run time
+                    ' The paths are quoted so names with spaces arrive as one argument each. At run time
                     ' Args(0) is this executable, Args(1) the clicked file and Args(2) "legacy",
                     ' which is how Load and OnLoad recognise a context-menu run.
-                    key.SetValue("", exePath & " """ & "%1" & """ ""legacy""")
+                    key.SetValue("", """" & exePath & """ """ & "%1" & """ ""legacy""")
                 End Using
 
                 MsgBox("Context menu entry installed successfully.", MsgBoxStyle.Information, "Install Complete")
@@ -321,7 +322,7 @@ Public Class frmRenameLikeLegalDoes
             Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(strKey, True)
                 ' Passing False means no error is raised if the entry is already gone. The shell
                 ' key itself is kept.
-                key.DeleteSubKeyTree(strKey2, False)
+                key?.DeleteSubKeyTree(strKey2, False)
             End Using
 
             MsgBox("Context menu entry uninstalled successfully.", MsgBoxStyle.Information, "Uninstall Complete")

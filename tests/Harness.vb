@@ -34,6 +34,15 @@ Public Module Harness
     End Function
 
     ''' <summary>
+    ''' Waits up to 30 seconds for the program to end, and ends it if it does not.
+    ''' </summary>
+    Public Function Ends(ByVal program As Process) As Boolean
+        Dim ended As Boolean = program.WaitForExit(30000)
+        If Not ended Then program.Kill()
+        Return ended
+    End Function
+
+    ''' <summary>
     ''' Writes the verb's settings as Install writes them with the defaults, but the date location.
     ''' </summary>
     Public Sub WriteSettings(ByVal dateLocation As String)

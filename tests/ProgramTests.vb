@@ -8,7 +8,7 @@ Public Class ProgramTests
         Registry.CurrentUser.DeleteSubKeyTree(VerbKey, False)
         Using window As New SettingsWindow()
             window.Click(150, 14) : Xdotool("key Home Return")
-            window.Click(150, 38) : Xdotool("key End shift+Home") : Xdotool("type dd.MM.yy")
+            window.Click(150, 38) : Xdotool("key Down Down Down")
             window.Click(30, 88) : window.Click(30, 112)
             window.Click(150, 150) : Xdotool("key End shift+Home") : Xdotool("type ""*.txt, *.docx""")
             window.Click(264, 18)
@@ -17,10 +17,10 @@ Public Class ProgramTests
         Assert.Equal("Dokumentenpräfix hinzufügen: JJJJMMTT", Value("", ""))
         Assert.Equal("*.txt OR *.docx", Value("", "AppliesTo"))
         Assert.Equal("DE", Value("", "Language"))
-        Assert.Equal("dd.MM.yy", Value("", "DateFormat"))
+        Assert.Equal("MM-dd-yyyy", Value("", "DateFormat"))
         Assert.Equal("suffix", Value("", "DateLocation"))
         Assert.Equal(ExePath & ",-0", Value("", "Icon"))
-        Assert.Equal(ExePath & " ""%1"" ""legacy""", Value("\command", ""))
+        Assert.Equal("""" & ExePath & """ ""%1"" ""legacy""", Value("\command", ""))
     End Sub
 
     <Fact>
@@ -51,11 +51,26 @@ Public Class ProgramTests
         Dim filePath As String = Path.Combine(folder, "my report.txt")
         File.WriteAllText(filePath, "")
         Using program As Process = StartProgram("""" & filePath & """ legacy")
-            Dim ended As Boolean = program.WaitForExit(30000)
-            If Not ended Then program.Kill()
-            Assert.True(ended)
+            Assert.True(Ends(program))
         End Using
         Assert.True(File.Exists(Path.Combine(folder, Now.ToString("yyyyMMdd") & "_my report.txt")))
+        ' A file dropped onto the program comes without "legacy" and is renamed the same way.
+        File.WriteAllText(filePath, "")
+        Using program As Process = StartProgram("""" & filePath & """")
+            Assert.True(Ends(program))
+        End Using
+        Assert.True(File.Exists(Path.Combine(folder, Now.ToString("yyyyMMdd") & "_2_my report.txt")))
+        ' A failed rename shows its message once, and the program quits when it is closed.
+        Using program As Process = StartProgram("""" & Path.Combine(folder, "missing.txt") & """ legacy")
+            Dim ok As String = ""
+            Assert.True(WaitFor(Function()
+                                    ok = Xdotool("search --onlyvisible --name ""^OK$""").Split(ControlChars.Lf)(0)
+                                    Return ok <> ""
+                                End Function))
+            Threading.Thread.Sleep(1000)
+            Xdotool("mousemove --window " & ok & " 5 5 click 1")
+            Assert.True(Ends(program))
+        End Using
         Directory.Delete(folder, True)
     End Sub
 
