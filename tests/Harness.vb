@@ -34,6 +34,19 @@ Public Module Harness
     End Function
 
     ''' <summary>
+    ''' Waits for the first window that xdotool's search finds, and gives its id after a second to draw.
+    ''' </summary>
+    Public Function FindWindow(ByVal search As String) As String
+        Dim id As String = ""
+        Assert.True(WaitFor(Function()
+                                id = Xdotool("search " & search).Split(ControlChars.Lf)(0)
+                                Return id <> ""
+                            End Function))
+        Threading.Thread.Sleep(1000)
+        Return id
+    End Function
+
+    ''' <summary>
     ''' Waits up to 30 seconds for the program to end, and ends it if it does not.
     ''' </summary>
     Public Function Ends(ByVal program As Process) As Boolean
@@ -68,15 +81,10 @@ Public Class SettingsWindow
     Implements IDisposable
 
     Public ReadOnly Program As Process = StartProgram("")
-    Private id As String
+    Private ReadOnly id As String = FindWindow("--name ""^Rename like Legal does""")
     Private ReadOnly geometry As New Dictionary(Of String, Integer)
 
     Public Sub New()
-        Assert.True(WaitFor(Function()
-                                id = Xdotool("search --name ""^Rename like Legal does""").Split(ControlChars.Lf)(0)
-                                Return id <> ""
-                            End Function))
-        Threading.Thread.Sleep(1000)
         For Each line As String In Xdotool("getwindowgeometry --shell " & id).Split(ControlChars.Lf)
             Dim pair As String() = line.Split("="c)
             geometry(pair(0)) = CInt(pair(1))

@@ -40,7 +40,7 @@ Public Class ProgramTests
     Public Sub ExitEndsTheProcess()
         Using window As New SettingsWindow()
             window.Click(264, 90)
-            Assert.True(window.Program.WaitForExit(30000))
+            Assert.True(Ends(window.Program))
         End Using
     End Sub
 
@@ -62,13 +62,7 @@ Public Class ProgramTests
         Assert.True(File.Exists(Path.Combine(folder, Now.ToString("yyyyMMdd") & "_2_my report.txt")))
         ' A failed rename shows its message once, and the program quits when it is closed.
         Using program As Process = StartProgram("""" & Path.Combine(folder, "missing.txt") & """ legacy")
-            Dim ok As String = ""
-            Assert.True(WaitFor(Function()
-                                    ok = Xdotool("search --onlyvisible --name ""^OK$""").Split(ControlChars.Lf)(0)
-                                    Return ok <> ""
-                                End Function))
-            Threading.Thread.Sleep(1000)
-            Xdotool("mousemove --window " & ok & " 5 5 click 1")
+            Xdotool("mousemove --window " & FindWindow("--onlyvisible --name ""^OK$""") & " 5 5 click 1")
             Assert.True(Ends(program))
         End Using
         Directory.Delete(folder, True)
