@@ -7,15 +7,15 @@ Public Class frmRenameLikeLegalDoes
     Dim rkReg As RegistryKey = Registry.CurrentUser
     Dim rkKey As RegistryKey
     ''' <summary>
-    ''' HKCU\Software\Classes\*\shell registers a per-user verb for every file type. strKey2 is the
+    ''' HKCU\Software\Classes\*\shell registers a per-user verb for every file type. strVerbKey is the
     ''' verb's subkey, and its default value is the menu label.
     ''' </summary>
-    Dim strKey As String = "Software\Classes\*\shell"
-    Dim strKey2 As String = "Rename like Legal does"
-    Dim strKey3 As String
-    Dim strKey3_EN As String = "Add document prefix: YYYYMMDD"
-    Dim strKey3_DE As String = "Dokumentenpräfix hinzufügen: JJJJMMTT"
-    Dim strKey3_FR As String = "Ajouter un préfixe au document: JJJJMMTT"
+    Dim strShellKey As String = "Software\Classes\*\shell"
+    Dim strVerbKey As String = "Rename like Legal does"
+    Dim strMenuLabel As String
+    Dim strMenuLabel_EN As String = "Add document prefix: YYYYMMDD"
+    Dim strMenuLabel_DE As String = "Dokumentenpräfix hinzufügen: JJJJMMTT"
+    Dim strMenuLabel_FR As String = "Ajouter un préfixe au document: JJJJMMTT"
     Dim msg_EN As String = "The file is locked by another process or inaccessible."
     Dim msg_DE As String = "Die Datei wird von einem anderen Prozess verwendet oder ist nicht zugänglich."
     Dim msg_FR As String = "Le fichier est verrouillé par un autre processus ou est inaccessible."
@@ -64,7 +64,7 @@ Public Class frmRenameLikeLegalDoes
                 Else
                     ' Language is read from the registry, because in a context-menu run the combo
                     ' box only holds its default.
-                    strLanguage = ReadRegValue(strKey & "\" & strKey2, "Language")
+                    strLanguage = ReadRegValue(strShellKey & "\" & strVerbKey, "Language")
                     If strLanguage = "DE" Then
                         MsgBox(msg_DE)
                     ElseIf strLanguage = "FR" Then
@@ -100,8 +100,8 @@ Public Class frmRenameLikeLegalDoes
         Dim incNumber As Integer = 2 'Incrementing integer
 
         'Read user settings from registry
-        dateFormat = ReadRegValue(strKey & "\" & strKey2, "DateFormat")
-        dateLocation = ReadRegValue(strKey & "\" & strKey2, "DateLocation")
+        dateFormat = ReadRegValue(strShellKey & "\" & strVerbKey, "DateFormat")
+        dateLocation = ReadRegValue(strShellKey & "\" & strVerbKey, "DateLocation")
 
         'Determine destination filename and rename if it already exists
         If dateLocation = "prefix" Then
@@ -256,11 +256,11 @@ Public Class frmRenameLikeLegalDoes
                 'Linguify labels based on selected language in combobox
                 strLanguage = Strings.Left(cmbLanguage.Text, 2)
                 If strLanguage = "DE" Then
-                    strKey3 = strKey3_DE
+                    strMenuLabel = strMenuLabel_DE
                 ElseIf strLanguage = "FR" Then
-                    strKey3 = strKey3_FR
+                    strMenuLabel = strMenuLabel_FR
                 Else
-                    strKey3 = strKey3_EN
+                    strMenuLabel = strMenuLabel_EN
                 End If
 
                 'Determine position of the date within the filename
@@ -277,10 +277,10 @@ Public Class frmRenameLikeLegalDoes
                 strFileFormat = Replace(strFileFormat, ",", " OR ")
 
                 'Create context menu key
-                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(strKey & "\" & strKey2)
+                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(strShellKey & "\" & strVerbKey)
 
                     'Write values to registry
-                    key.SetValue("", strKey3) 'Entry label that appears in context menu
+                    key.SetValue("", strMenuLabel) 'Entry label that appears in context menu
                     key.SetValue("AppliesTo", strFileFormat)
                     key.SetValue("Icon", exePath & ",-0")
                     key.SetValue("Language", strLanguage)
@@ -294,7 +294,7 @@ Public Class frmRenameLikeLegalDoes
                 End Using
 
                 'Add command line for pointing to this executable
-                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(strKey & "\" & strKey2 & "\command")
+                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(strShellKey & "\" & strVerbKey & "\command")
                     ' The paths are quoted so names with spaces arrive as one argument each. At run time
                     ' Args(0) is this executable, Args(1) the clicked file and Args(2) "legacy",
                     ' which is how Load and OnLoad recognise a context-menu run.
@@ -319,10 +319,10 @@ Public Class frmRenameLikeLegalDoes
     Private Sub btnUninstall_Click(sender As Object, e As EventArgs) Handles btnUninstall.Click
 
         Try
-            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(strKey, True)
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(strShellKey, True)
                 ' Passing False means no error is raised if the entry is already gone. The shell
                 ' key itself is kept.
-                key?.DeleteSubKeyTree(strKey2, False)
+                key?.DeleteSubKeyTree(strVerbKey, False)
             End Using
 
             MsgBox("Context menu entry uninstalled successfully.", MsgBoxStyle.Information, "Uninstall Complete")
