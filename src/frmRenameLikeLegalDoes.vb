@@ -27,7 +27,6 @@ Public Class frmRenameLikeLegalDoes
     ''' <param name="e"></param>
     Private Sub frmRenameLikeLegalDoes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim exePath As String = String.Empty
         Dim filePath As String = String.Empty
         Dim newPath As String = String.Empty
 
@@ -56,7 +55,6 @@ Public Class frmRenameLikeLegalDoes
                     ShowInTaskbar = False
                     Size = New Size(0, 0)
                 End If
-                exePath = Args(0)
                 If Args.Length >= 2 Then filePath = Args(1) 'Path of the argument
                 If Not IsFileLocked(filePath) Then
                     newPath = CheckFileExists(filePath)
