@@ -28,7 +28,6 @@ Public Class frmRenameLikeLegalDoes
     Private Sub frmRenameLikeLegalDoes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim filePath As String = String.Empty
-        Dim newPath As String = String.Empty
 
         'Initialize comboxes
         cmbLanguage.Items.Add("DE - German")
@@ -57,8 +56,7 @@ Public Class frmRenameLikeLegalDoes
                 End If
                 If Args.Length >= 2 Then filePath = Args(1) 'Path of the argument
                 If Not IsFileLocked(filePath) Then
-                    newPath = CheckFileExists(filePath)
-                    File.Move(filePath, newPath)
+                    File.Move(filePath, CheckFileExists(filePath))
                 Else
                     ' Language is read from the registry, because in a context-menu run the combo
                     ' box only holds its default.
