@@ -5,7 +5,6 @@ Imports Microsoft.Win32
 Public Class frmRenameLikeLegalDoes
 
     Dim rkReg As RegistryKey = Registry.CurrentUser
-    Dim rkKey As RegistryKey
     ''' <summary>
     ''' HKCU\Software\Classes\*\shell registers a per-user verb for every file type. strVerbKey is the
     ''' verb's subkey, and its default value is the menu label.
