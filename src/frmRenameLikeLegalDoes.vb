@@ -53,7 +53,7 @@ Public Class frmRenameLikeLegalDoes
                     ShowInTaskbar = False
                     Size = New Size(0, 0)
                 End If
-                If Args.Length >= 2 Then filePath = Args(1) 'Path of the argument
+                filePath = Args(1) 'Path of the argument
                 If Not IsFileLocked(filePath) Then
                     File.Move(filePath, CheckFileExists(filePath))
                 Else
