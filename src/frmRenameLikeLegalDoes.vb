@@ -168,7 +168,6 @@ Public Class frmRenameLikeLegalDoes
             Return True
         Finally
             If fileStream IsNot Nothing Then
-                fileStream.Close()
                 fileStream.Dispose()
             End If
         End Try
