@@ -1,4 +1,3 @@
-Imports Microsoft.VisualBasic
 Imports System.IO
 Imports Microsoft.Win32
 
