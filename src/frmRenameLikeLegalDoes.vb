@@ -3,7 +3,6 @@ Imports Microsoft.Win32
 
 Public Class frmRenameLikeLegalDoes
 
-    Dim rkReg As RegistryKey = Registry.CurrentUser
     ''' <summary>
     ''' HKCU\Software\Classes\*\shell registers a per-user verb for every file type. strVerbKey is the
     ''' verb's subkey, and its default value is the menu label.
@@ -207,7 +206,7 @@ Public Class frmRenameLikeLegalDoes
     ''' <remarks></remarks>
     Public Function ReadRegValue(ByVal SubKey As String, ByVal ValKey As String) As String
         Dim returnValue As Object = Nothing
-        Using key As RegistryKey = rkReg.OpenSubKey(SubKey, False)
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(SubKey, False)
             If key Is Nothing Then
                 Console.WriteLine("Registry key Not found: " & SubKey)
             Else
