@@ -208,7 +208,7 @@ Public Class frmRenameLikeLegalDoes
         Dim returnValue As Object = Nothing
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(SubKey, False)
             If key Is Nothing Then
-                Console.WriteLine("Registry key Not found: " & SubKey)
+                Console.WriteLine("Registry key not found: " & SubKey)
             Else
                 returnValue = key.GetValue(ValKey, Nothing)
                 If returnValue Is Nothing Then
